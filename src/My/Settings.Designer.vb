@@ -43,6 +43,15 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Port=3307;Database=Company;User ID=root;IgnoreCommandTransaction=true")>  _
+        Public ReadOnly Property CompanyDb() As String
+            Get
+                Return CType(Me("CompanyDb"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
