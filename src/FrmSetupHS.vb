@@ -52,7 +52,7 @@ Public Class FrmSetupHS
         Dim ZipPath As String
         InstallDir = Logic.NET.Shared.SharedMethods.ClsLOGICGlobal.InstallPath
 
-        ZipPath = System.IO.Path.Combine(Logic.NET.Shared.SharedMethods.ClsLOGICGlobal.InstallPath, "LHS.Zip")
+        ZipPath = System.IO.Path.Combine(Logic.NET.Shared.SharedMethods.ClsLOGICGlobal.InstallPath, "LHS.zip")
 
         ' Writes the embedded zip over any earlier copy in the install folder on every load.
         System.IO.File.WriteAllBytes(System.IO.Path.Combine(Logic.NET.Shared.SharedMethods.ClsLOGICGlobal.InstallPath, "LHS.zip"), My.Resources.LHS)
@@ -63,8 +63,7 @@ Public Class FrmSetupHS
         End If
 
 
-        Dim objShellApp = Activator.CreateInstance( _
-           System.Type.GetTypeFromProgID("Shell.Application"))
+        Dim objShellApp = CreateObject("Shell.Application")
 
         Dim objFile, objzipdfile
 
@@ -226,6 +225,7 @@ Public Class FrmSetupHS
 
         Finally
             Me.Cursor = Cursors.Default
+            ProgressBar1.Value = 0
             Rs.CloseRecordset()
             Rs = Nothing
         End Try
