@@ -33,11 +33,10 @@ Public Class FrmSetupHSTests
         Return Table
     End Function
 
-    Private Function Open() As FrmSetupHS
+    Private Sub Open()
         Form = New FrmSetupHS()
         Form.Show()
-        Return Form
-    End Function
+    End Sub
 
     ' Runs the action, answering each message box it shows with the next of the given buttons;
     ' returns what the boxes said.
@@ -121,8 +120,8 @@ Public Class FrmSetupHSTests
     Public Sub DeleteClearsTheChapterAndTheLength()
         Open()
         Refresh(1, 0)
-        Dim PressDelete = Sub(name As Control) GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance) _
-            .Invoke(name, New Object() {New KeyEventArgs(Keys.Delete)})
+        Dim PressDelete = Sub(combo As Control) GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance) _
+            .Invoke(combo, New Object() {New KeyEventArgs(Keys.Delete)})
         PressDelete(Form.cmbChapter)
         Form.CmdRefresh.PerformClick()
         Assert.Equal({"09", "84"}, GridCodes())
@@ -138,6 +137,7 @@ Public Class FrmSetupHSTests
         Assert.Equal({"Are you sure you want to save changes", "Done..."}, Save("Yes", "OK"))
         Dim Saved As DataTable = Query("SELECT * FROM HS_Mst WHERE Code <> 0 ORDER BY HS_Serial_No")
         Assert.Equal(11, Saved.Rows.Count)
+        Assert.Equal(11, Saved.DefaultView.ToTable(True, "HS_Code").Rows.Count)
         Dim Computer As DataRow = Saved.Select("HS_Code = '8471'").Single()
         Assert.Equal(8471, Computer("HS_Serial_No"))
         Assert.Equal(200, CStr(Computer("HS_Description")).Length)
