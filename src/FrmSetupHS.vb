@@ -73,6 +73,16 @@ Public Class FrmSetupHS
         ' Flag 4 hides the shell's copy progress dialog.
         objFile.CopyHere(objzipdfile.Items, 4)
 
+        ' The shell copies in the background: waits, at most 30 seconds, until LHS.mdb is written and let go.
+        For nWait As Integer = 1 To 300
+            Try
+                IO.File.Open(InstallDir & "\" & "LHS.mdb", IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.None).Close()
+                Exit For
+            Catch ex As IO.IOException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+
         ' The Jet 4.0 provider is available only to 32-bit processes.
         MDBConnString_ = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Logic.NET.Shared.SharedMethods.ClsLOGICGlobal.InstallPath & "\" & "LHS.mdb;"
 

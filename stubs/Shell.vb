@@ -1,5 +1,6 @@
 ' Stand-in for the Windows shell's Shell.Application, which Mono cannot make: a folder's CopyHere
-' given a zip's items unpacks them there, with only the members that FrmSetupHS calls.
+' given a zip's items unpacks them there in the background, as the shell does, with only the members
+' that FrmSetupHS calls.
 
 Imports System.IO.Compression
 
@@ -27,11 +28,15 @@ Namespace Global.Shell
 
         ' The options (such as 4, no progress dialog) change nothing here: no dialog is shown.
         Public Sub CopyHere(ByVal items As ShellFolder, ByVal options As Object)
-            Using Zip As ZipArchive = ZipFile.OpenRead(items.Path)
-                For Each Entry As ZipArchiveEntry In Zip.Entries
-                    Entry.ExtractToFile(IO.Path.Combine(Path, Entry.FullName), True)
-                Next
-            End Using
+            Dim Copier As New Threading.Thread(
+                Sub()
+                    Using Zip As ZipArchive = ZipFile.OpenRead(items.Path)
+                        For Each Entry As ZipArchiveEntry In Zip.Entries
+                            Entry.ExtractToFile(IO.Path.Combine(Path, Entry.FullName), True)
+                        Next
+                    End Using
+                End Sub)
+            Copier.Start()
         End Sub
     End Class
 
