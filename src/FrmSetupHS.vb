@@ -390,6 +390,13 @@ Public Class FrmSetupHS
 
     End Sub
 
+    Private Sub FrmSetupHS_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+
+        ' The window's own close button does not go through CmdClose.
+        If cnn IsNot Nothing Then cnn.Close()
+
+    End Sub
+
     Private Sub CmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSave.Click
 
         If MsgBox("Are you sure you want to save changes", vbQuestion + vbYesNo, "Save") = vbNo Then

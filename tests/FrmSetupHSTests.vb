@@ -98,6 +98,15 @@ Public Class FrmSetupHSTests
     End Sub
 
     <Fact>
+    Public Sub ClosingTheWindowClosesTheBundledDatabase()
+        Open()
+        Dim Cnn As Object = GetType(FrmSetupHS).GetField("cnn", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Form)
+        Dim Sqlite As Object = Cnn.GetType().GetField("Sqlite", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Cnn)
+        Form.Close()
+        Assert.Equal(ConnectionState.Closed, CType(Sqlite.State, ConnectionState))
+    End Sub
+
+    <Fact>
     Public Sub LoadReplacesTheOldDatabaseAndFillsTheLists()
         Dim Mdb As String = IO.Path.Combine(Logic.NET.Shared.SharedMethods.ClsLOGICGlobal.InstallPath, "LHS.mdb")
         IO.File.WriteAllText(Mdb, "an older copy")
