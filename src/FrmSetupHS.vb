@@ -383,7 +383,7 @@ Public Class FrmSetupHS
     End Function
 
 
-    Private Sub CmdClose_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdClose.Click
+    Private Sub CmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdClose.Click
 
         cnn.Close()
         Me.Close()
