@@ -252,7 +252,7 @@ Public Class FrmSetupHS
     ''' <summary>
     ''' Rebuilds the grid and ArrHSDetails from the bundled database using the current filters.
     ''' </summary>
-    Private Sub RetrieveFromExcel()
+    Private Sub RetrieveFromMDB()
 
         Try
 
@@ -408,7 +408,7 @@ Public Class FrmSetupHS
 
     Private Sub CmdRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdRefresh.Click
 
-        RetrieveFromExcel()
+        RetrieveFromMDB()
 
     End Sub
 
