@@ -65,13 +65,13 @@ Public Class FrmSetupHS
 
         Dim objShellApp = CreateObject("Shell.Application")
 
-        Dim objFile, objzipdfile
+        Dim objInstallFolder, objZipFolder
 
-        objFile = objShellApp.NameSpace(InstallDir)
-        objzipdfile = objShellApp.NameSpace(ZipPath)
+        objInstallFolder = objShellApp.NameSpace(InstallDir)
+        objZipFolder = objShellApp.NameSpace(ZipPath)
 
         ' Flag 4 hides the shell's copy progress dialog.
-        objFile.CopyHere(objzipdfile.Items, 4)
+        objInstallFolder.CopyHere(objZipFolder.Items, 4)
 
         ' The shell copies in the background: waits, at most 30 seconds, until LHS.mdb is written and let go.
         For nWait As Integer = 1 To 300
