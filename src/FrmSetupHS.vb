@@ -43,9 +43,6 @@ Public Class FrmSetupHS
 
     Private Sub FrmSetupHS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim sFilterCriteria As String = ""
-        Dim nFilterType As Short = -1
-
         Logic.NET.Shared.SharedMethods.OpenConnections()
 
         Dim InstallDir As String
