@@ -32,7 +32,12 @@ Namespace Global.Shell
                 Sub()
                     Using Zip As ZipArchive = ZipFile.OpenRead(items.Path)
                         For Each Entry As ZipArchiveEntry In Zip.Entries
-                            Entry.ExtractToFile(IO.Path.Combine(Path, Entry.FullName), True)
+                            ' As the shell holds a file until it is written, no one may open it half
+                            ' written: it is unpacked under another name and then renamed.
+                            Dim Target As String = IO.Path.Combine(Path, Entry.FullName)
+                            Entry.ExtractToFile(Target & ".part", True)
+                            IO.File.Delete(Target)
+                            IO.File.Move(Target & ".part", Target)
                         Next
                     End Using
                 End Sub)
